@@ -125,8 +125,7 @@ Public Class JobTests
         File.Delete("/tmp/browser.log")
         Using l As New Launched()
             l.Click(l.Window.wow_site)
-            Assert.True(Launched.WaitFor(Function() File.Exists("/tmp/browser.log")))
-            Assert.Equal({"https://gameserver.example"}, File.ReadAllLines("/tmp/browser.log"))
+            Assert.True(Launched.WaitFor(Function() File.Exists("/tmp/browser.log") AndAlso File.ReadAllText("/tmp/browser.log") = "https://gameserver.example" & vbLf))
             Assert.Empty(l.Captions)
         End Using
     End Sub
@@ -140,8 +139,8 @@ Public Class JobTests
             Using l As New Launched()
                 l.Click(l.Window.wow_play)
                 Assert.True(l.Window.IsDisposed)
-                Assert.True(Launched.WaitFor(Function() File.Exists("/tmp/wow.log")))
-                Assert.Equal({"started in " & Path.Combine(Environment.CurrentDirectory, "wotlk")}, File.ReadAllLines("/tmp/wow.log"))
+                Dim started = "started in " & Path.Combine(Environment.CurrentDirectory, "wotlk") & vbLf
+                Assert.True(Launched.WaitFor(Function() File.Exists("/tmp/wow.log") AndAlso File.ReadAllText("/tmp/wow.log") = started))
             End Using
             Environment.CurrentDirectory = Served
             Using l As New Launched()
