@@ -210,15 +210,13 @@ Public Class Form1
 
     Private Sub wow_play_Click(sender As Object, e As EventArgs) Handles wow_play.Click
         ' Chemin vers Wow.exe
-        Dim wowPath As String = "wotlk/Wow.exe"
+        Dim wowPath As String = System.IO.Path.Combine(Application.StartupPath, "wotlk/Wow.exe")
 
         ' Vérifie si le fichier Wow.exe existe
         If System.IO.File.Exists(wowPath) Then
             Try
                 ' Lance Wow.exe et ferme le Launcher
                 Dim gameProcess As New Process()
-                ' This path is resolved against the current working directory, while the cache and
-                ' realmlist paths use Application.StartupPath.
                 gameProcess.StartInfo.FileName = wowPath
                 ' The game starts inside the wotlk folder so its own relative paths resolve there.
                 gameProcess.StartInfo.WorkingDirectory = System.IO.Path.GetDirectoryName(wowPath)
@@ -291,15 +289,20 @@ Public Class Form1
             AddHandler webclientInstance.DownloadProgressChanged, Sub(s, args) ProgressBar1.Value = args.ProgressPercentage
             AddHandler webclientInstance.DownloadFileCompleted, Sub(s, args)
                                                                     ' This is the only place the flag is cleared.
-                                                                    ' Completed fires on success, error or cancel, but a
-                                                                    ' message is shown only on success.
+                                                                    ' Completed fires on success, error or cancel, but it
+                                                                    ' shows its message only on success; errors reach the
+                                                                    ' Catch below.
                                                                     isDownloading = False
                                                                     ProgressBar1.Visible = False
                                                                     If args.Error Is Nothing Then
                                                                         MessageBox.Show("WoW téléchargé !")
                                                                     End If
                                                                 End Sub
-            Await webclientInstance.DownloadFileTaskAsync(New Uri(dlLinkPath), dlFilePath)
+            Try
+                Await webclientInstance.DownloadFileTaskAsync(New Uri(dlLinkPath), dlFilePath)
+            Catch ex As Exception
+                MessageBox.Show("Impossible de télécharger le jeu : " & ex.Message)
+            End Try
         End Using
     End Sub
 End Class

@@ -133,16 +133,20 @@ Public Class JobTests
     <Fact>
     Sub PlayStartsTheGameInsideWotlkAndClosesOrSaysItIsMissing()
         Dim here = Environment.CurrentDirectory
+        Dim wotlk = Path.Combine(Application.StartupPath, "wotlk")
         File.Delete("/tmp/wow.log")
         Try
-            Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+            ' Started from elsewhere, as from a shortcut: the game beside the launcher is still found.
+            Environment.CurrentDirectory = Served
+            Directory.CreateDirectory(wotlk)
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "wotlk", "Wow.exe"), Path.Combine(wotlk, "Wow.exe"), True)
             Using l As New Launched()
                 l.Click(l.Window.wow_play)
                 Assert.True(l.Window.IsDisposed)
-                Dim started = "started in " & Path.Combine(Environment.CurrentDirectory, "wotlk") & vbLf
-                Assert.True(Launched.WaitFor(Function() File.Exists("/tmp/wow.log") AndAlso File.ReadAllText("/tmp/wow.log") = started))
+                Assert.True(Launched.WaitFor(Function() File.Exists("/tmp/wow.log") AndAlso File.ReadAllText("/tmp/wow.log") = "started in " & wotlk & vbLf))
             End Using
-            Environment.CurrentDirectory = Served
+            Directory.Delete(wotlk, True)
+            Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
             Using l As New Launched()
                 l.Click(l.Window.wow_play)
                 Assert.Equal({"Erreur de recherche"}, l.Captions)
@@ -150,6 +154,7 @@ Public Class JobTests
             End Using
         Finally
             Environment.CurrentDirectory = here
+            If Directory.Exists(wotlk) Then Directory.Delete(wotlk, True)
         End Try
     End Sub
 
@@ -158,13 +163,24 @@ Public Class JobTests
         Dim zip = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "Downloads", "wotlk.zip")
         Directory.CreateDirectory(Path.GetDirectoryName(zip))
         File.Delete(zip)
+        Dim archive = Served & "dl/game/wotlk.zip"
         Using l As New Launched()
             l.Click(l.Window.wow_dl)
             l.Click(l.Window.wow_dl)
             Assert.True(Launched.WaitFor(Function() l.Texts.Count = 2))
             Assert.Equal({"Un téléchargement est déjà en cours !", "WoW téléchargé !"}, l.Texts)
             Assert.False(l.Window.ProgressBar1.Visible)
-            Assert.Equal(File.ReadAllBytes(Served & "dl/game/wotlk.zip"), File.ReadAllBytes(zip))
+            Assert.Equal(File.ReadAllBytes(archive), File.ReadAllBytes(zip))
+            ' A failed download says so.
+            File.Move(archive, archive & ".gone")
+            Try
+                l.Click(l.Window.wow_dl)
+                Assert.True(Launched.WaitFor(Function() l.Texts.Count = 3))
+                Assert.StartsWith("Impossible de télécharger le jeu : ", l.Texts(2))
+                Assert.False(l.Window.ProgressBar1.Visible)
+            Finally
+                File.Move(archive & ".gone", archive)
+            End Try
         End Using
     End Sub
 End Class
