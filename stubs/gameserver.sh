@@ -9,8 +9,8 @@ mkdir -p "$dir/www/launcher" "$dir/www/dl/game"
 if [ ! -f "$dir/cert.pem" ]; then
   openssl req -x509 -newkey rsa:2048 -nodes -days 365 -subj /CN=gameserver.example \
     -addext subjectAltName=DNS:gameserver.example -keyout "$dir/key.pem" -out "$dir/cert.pem" 2>/dev/null
-  cert-sync --user "$dir/cert.pem" >/dev/null
 fi
+cert-sync --user "$dir/cert.pem" >/dev/null
 grep -q ' gameserver.example' /etc/hosts || echo '127.0.0.1 gameserver.example' >> /etc/hosts
 echo "${SERVER_VERSION:-2.0.0}" > "$dir/www/launcher/version.txt"
 rm -f "$dir/www/dl/game/wotlk.zip"
@@ -30,4 +30,9 @@ http {
   }
 }
 CONF
-nginx -c "$dir/nginx.conf" -s reload 2>/dev/null || nginx -c "$dir/nginx.conf"
+# Reload only the nginx that the pid file names; a pid file left from an earlier machine may name another process.
+if [ "$(cat "/proc/$(cat "$dir/nginx.pid" 2>/dev/null)/comm" 2>/dev/null)" = nginx ]; then
+  nginx -c "$dir/nginx.conf" -s reload
+else
+  nginx -c "$dir/nginx.conf"
+fi
