@@ -30,9 +30,6 @@ http {
   }
 }
 CONF
-# Reload only the nginx that the pid file names; a pid file left from an earlier machine may name another process.
-if [ "$(cat "/proc/$(cat "$dir/nginx.pid" 2>/dev/null)/comm" 2>/dev/null)" = nginx ]; then
-  nginx -c "$dir/nginx.conf" -s reload
-else
-  nginx -c "$dir/nginx.conf"
-fi
+# Start one here; the pid file may name an nginx of another machine or network namespace. Reload
+# only when this one's port is already held (an earlier start here).
+nginx -c "$dir/nginx.conf" 2>/dev/null || nginx -c "$dir/nginx.conf" -s reload
